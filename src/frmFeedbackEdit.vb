@@ -12,8 +12,9 @@ Public Class frmFeedbackEdit
     Private ds As New DataSet
     Public isAdmin As Boolean = False
     Private groupId As String = CommonHelper.GetGmConfig(GmConfig.FEED_BACK_GROUP_ID)
-    Private feedbackPicUrl As String = "http://files.service.example/service/feedback_"
-    Private feedbackDiaPicUrl As String = "http://files.service.example/service/feedbackDia_"
+    Private apiUrl As String = CommonHelper.GetGmConfig(GmConfig.API_URL)
+    Private feedbackPicUrl As String = CommonHelper.GetGmConfig(GmConfig.FILE_URL) & "feedback_"
+    Private feedbackDiaPicUrl As String = CommonHelper.GetGmConfig(GmConfig.FILE_URL) & "feedbackDia_"
 
     Private Sub frmFeedbackEdit_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim sql As String = "SELECT * FROM S_PRIVILEGE WHERE CLASS_NAME IS NOT NULL ORDER BY PRIVILEGE_NAME"
@@ -113,7 +114,7 @@ Public Class frmFeedbackEdit
     End Sub
 
     Private Sub getData()
-        Dim url As New Uri("https://www.service.example/tms/server/client/api5.php?fun=getFeedbackDetail&id=" & id)
+        Dim url As New Uri(apiUrl & "?fun=getFeedbackDetail&id=" & id)
         Dim request As HttpWebRequest = DirectCast(WebRequest.CreateDefault(url), HttpWebRequest)
         request.Method = "GET"
         Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
@@ -338,7 +339,7 @@ Public Class frmFeedbackEdit
         settings.StringEscapeHandling = StringEscapeHandling.EscapeNonAscii
         Dim jsonStr = JsonConvert.SerializeObject(ds, settings)
 
-        Dim uri As String = "https://www.service.example/tms/server/client/api5.php?fun=addFeedback"
+        Dim uri As String = apiUrl & "?fun=addFeedback"
         Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
         Dim postData As String = jsonStr
         Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)
@@ -427,7 +428,7 @@ Public Class frmFeedbackEdit
         settings.StringEscapeHandling = StringEscapeHandling.EscapeNonAscii
         Dim jsonStr = JsonConvert.SerializeObject(ds, settings)
 
-        Dim uri As String = "https://www.service.example/tms/server/client/api5.php?fun=addDia"
+        Dim uri As String = apiUrl & "?fun=addDia"
         Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
         Dim postData As String = jsonStr
         Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)
@@ -448,7 +449,7 @@ Public Class frmFeedbackEdit
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         If MessageBox.Show("确定撤销事件吗?", "提示", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = DialogResult.Yes Then
 
-            Dim uri As String = "https://www.service.example/tms/server/client/api5.php?fun=cancelFeedback&id=" & id
+            Dim uri As String = apiUrl & "?fun=cancelFeedback&id=" & id
             Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
             Dim postData As String = ""
             Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)
@@ -470,7 +471,7 @@ Public Class frmFeedbackEdit
     Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
         If MessageBox.Show("确定关闭事件吗?", "提示", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = DialogResult.Yes Then
 
-            Dim uri As String = "https://www.service.example/tms/server/client/api5.php?fun=closeFeedback&id=" & id
+            Dim uri As String = apiUrl & "?fun=closeFeedback&id=" & id
             Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
             Dim postData As String = ""
             Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)
@@ -492,7 +493,7 @@ Public Class frmFeedbackEdit
     Private Sub btnDo_Click(sender As Object, e As EventArgs) Handles btnDo.Click
         If MessageBox.Show("状态将改为处理中，确定吗?", "提示", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = DialogResult.Yes Then
 
-            Dim uri As String = "https://www.service.example/tms/server/client/api5.php?fun=doFeedback&id=" & id
+            Dim uri As String = apiUrl & "?fun=doFeedback&id=" & id
             Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
             Dim postData As String = ""
             Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)
@@ -517,7 +518,7 @@ Public Class frmFeedbackEdit
     Private Sub btnFinish_Click(sender As Object, e As EventArgs) Handles btnFinish.Click
         If MessageBox.Show("状态将改为已处理，确定吗?", "提示", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = DialogResult.Yes Then
 
-            Dim uri As String = "https://www.service.example/tms/server/client/api5.php?fun=finishFeedback&id=" & id & "&finishBy=" & TMS.Model.UserInfo.userName
+            Dim uri As String = apiUrl & "?fun=finishFeedback&id=" & id & "&finishBy=" & TMS.Model.UserInfo.userName
             Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
             Dim postData As String = ""
             Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)

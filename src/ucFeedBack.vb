@@ -11,7 +11,8 @@ Imports TMS.GUI.Control
 
 Public Class ucFeedBack
     Private dt As DataTable
-    Private groupId As String = Common.CommonHelper.GetGmConfig(GmConfig.FeedBack)
+    Private groupId As String = Common.CommonHelper.GetGmConfig(GmConfig.FEED_BACK_GROUP_ID)
+    Private apiUrl As String = Common.CommonHelper.GetGmConfig(GmConfig.API_URL)
     Private isAdmin As Boolean = False
 
     Private Sub ucFeedBack_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -23,7 +24,7 @@ Public Class ucFeedBack
             edtCreateBy.Properties.Items.Add(dr("STAFF_NAME").ToString)
         Next
 
-        Dim url As New Uri("https://tms-server.example/tms/server/client/api5.php?fun=getGroup")
+        Dim url As New Uri(apiUrl + "?fun=getGroup")
         Dim request As HttpWebRequest = DirectCast(WebRequest.CreateDefault(url), HttpWebRequest)
         request.Method = "GET"
         Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
@@ -89,7 +90,7 @@ Public Class ucFeedBack
             sSqlWhere += "AND (CASE (SELECT COUNT(*) FROM D_FEEDBACK_DIA WHERE FEEDBACK_ID=D_FEEDBACK.ID) WHEN 0 THEN '否' ELSE (SELECT CASE CREATE_BY WHEN '" + SqlText(UserInfo.userName) + "' THEN '否' ELSE '是' END FROM D_FEEDBACK_DIA WHERE FEEDBACK_ID=D_FEEDBACK.ID ORDER BY ID DESC LIMIT 1) END)='" + SqlText(edtBRes.Text) + "'"
         End If
 
-        Dim url As New Uri("https://tms-server.example/tms/server/client/api5.php?fun=getFeedback&slimit=" + Uri.EscapeDataString(sSqlWhere) + "&createBy=" + Uri.EscapeDataString(If(UserInfo.userName, "")))
+        Dim url As New Uri(apiUrl + "?fun=getFeedback&slimit=" + Uri.EscapeDataString(sSqlWhere) + "&createBy=" + Uri.EscapeDataString(If(UserInfo.userName, "")))
         Dim request As HttpWebRequest = DirectCast(WebRequest.CreateDefault(url), HttpWebRequest)
         request.Method = "GET"
         Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
