@@ -33,6 +33,7 @@ Public Class DialogTests
         Assert.Equal({"订单管理", "车辆管理", "问题反馈"}.OrderBy(Function(s) s), modules.OrderBy(Function(s) s))
         Dim row = Rows(screen).Single(Function(r) r("QUES_DESC").ToString() = description)
         Assert.Equal({"系统BUG", "订单管理", "13800000000", "张三", "已提交"}, {row("TYPE"), row("MODEL_NAME"), row("PHONE"), row("CREATE_BY"), row("STATUS")})
+        Assert.Equal("1", Detail(row("ID").ToString())("detail")("PIC_NO").ToString())
         Assert.NotEmpty(Download("feedback_" & row("ID").ToString() & "_1.jpg"))
     End Sub
 

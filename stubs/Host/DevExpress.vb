@@ -213,6 +213,8 @@ Namespace DevExpress.XtraEditors
         Inherits Form
         Public ReadOnly Property Appearance As New AppearanceObject
         Public ReadOnly Property LookAndFeel As New UserLookAndFeel
+        ' Plain, like Appearance.Font: scaling against a font the machine lacks would shrink the layout.
+        Public Shadows Property AutoScaleMode As AutoScaleMode
     End Class
 
     Public Class XtraUserControl
@@ -502,6 +504,7 @@ Namespace DevExpress.XtraGrid.Columns
             End Get
             Set(value As Boolean)
                 isVisible = value
+                If value AndAlso index < 0 Then index = Integer.MaxValue ' shown last until placed
                 View?.GridControl?.RefreshColumns()
             End Set
         End Property
