@@ -36,7 +36,7 @@ Public Class ScreenTests
 
     <Fact>
     Sub OpenScreenFillsListsAndFleetRows()
-        Dim other = AddFeedback("张三", "other fleet " & Guid.NewGuid().ToString(), group:=2)
+        AddFeedback("张三", "other fleet " & Guid.NewGuid().ToString(), group:=2)
         Dim screen = OpenScreen("张三")
         Assert.Equal({"", "admin", "张三", "李四"}.OrderBy(Function(s) s), screen.edtCreateBy.Properties.Items.Cast(Of String).OrderBy(Function(s) s))
         Assert.Contains("二车队", DirectCast(screen.edtGroup.Properties.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r("GROUP_NAME").ToString()))

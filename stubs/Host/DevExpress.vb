@@ -389,8 +389,6 @@ Namespace DevExpress.XtraGrid
     Public Class GridControl
         Inherits DataGridView
 
-        Private view As BaseView
-
         Public Sub New()
             AutoGenerateColumns = False
             AllowUserToAddRows = False
@@ -402,18 +400,10 @@ Namespace DevExpress.XtraGrid
         Public ReadOnly Property ViewCollection As New List(Of BaseView)
 
         Public Property MainView As BaseView
-            Get
-                Return view
-            End Get
-            Set(value As BaseView)
-                view = value
-                RefreshColumns()
-            End Set
-        End Property
 
         Friend Sub RefreshColumns()
             Columns.Clear()
-            Dim gridView = TryCast(view, GridView)
+            Dim gridView = TryCast(MainView, GridView)
             If gridView Is Nothing Then Return
             For Each column In gridView.Columns.Where(Function(c) c.Visible).OrderBy(Function(c) c.VisibleIndex)
                 Columns.Add(New DataGridViewTextBoxColumn With {.Name = column.Name, .HeaderText = column.Caption, .DataPropertyName = column.FieldName, .Width = column.Width})
