@@ -70,6 +70,27 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Sub DoubleClickedScreenshotGoesToViewer()
+        Dim id = AddFeedback("张三", "view " & Guid.NewGuid().ToString())
+        Dim bin = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+        Dim opened = Path.Combine(bin, "opened")
+        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >" & opened & ".new && mv " & opened & ".new " & opened & vbLf)
+        System.Diagnostics.Process.Start("chmod", "+x " & Path.Combine(bin, "xdg-open")).WaitForExit()
+        Dim systemPath = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & systemPath)
+        Try
+            OpenFeedback("张三", id, Sub(dialog)
+                                        DoubleClick(dialog.pnl1.Controls.OfType(Of PictureEdit).Single())
+                                        dialog.Close()
+                                    End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", systemPath)
+        End Try
+        Threading.SpinWait.SpinUntil(Function() File.Exists(opened), 5000)
+        Assert.Equal(Path.Combine(Application.StartupPath, "Temp", "feedback_" & id & "_1.jpg"), File.ReadAllText(opened).Trim())
+    End Sub
+
+    <Fact>
     Sub ReplyPostsMessageWithPicture()
         Dim id = AddFeedback("张三", "reply " & Guid.NewGuid().ToString())
         OpenFeedback("张三", id, Sub(dialog)

@@ -63,7 +63,11 @@ Module Ui
     Sub DoubleClickRow(screen As ucFeedBack, id As String)
         Dim grid = screen.grdList
         grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) DirectCast(r.DataBoundItem, DataRowView)("ID").ToString() = id).Cells(0)
-        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {EventArgs.Empty})
+        DoubleClick(grid)
+    End Sub
+
+    Sub DoubleClick(control As Control)
+        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
     End Sub
 
     Function Rows(screen As ucFeedBack) As DataRow()
