@@ -121,6 +121,7 @@ Public Class frmFeedbackEdit
         Dim responseStream As Stream = response.GetResponseStream()
         Dim sr As New StreamReader(responseStream)
         Dim responseString As String = sr.ReadToEnd()
+        response.Close()
         Dim data = DirectCast(JsonConvert.DeserializeObject(responseString), Linq.JObject)
         Dim detail = DirectCast(data.GetValue("detail"), Linq.JObject)
         Dim dr As DataRow = ds.Tables("D_FEEDBACK").NewRow
@@ -156,9 +157,13 @@ Public Class frmFeedbackEdit
                 responseStream = response.GetResponseStream()
                 Dim bmp As New Bitmap(responseStream)
                 bmp.Save(stem)
+                bmp.Dispose()
+                response.Close()
             End If
             Dim fs = New FileStream(stem, FileMode.Open, FileAccess.Read)
-            pic.Image = Image.FromStream(fs)
+            Using img = Image.FromStream(fs)
+                pic.Image = New Bitmap(img)
+            End Using
             fs.Close()
             pic.Tag = stem
             AddHandler pic.DoubleClick, AddressOf picClick
@@ -227,9 +232,13 @@ Public Class frmFeedbackEdit
                         responseStream = response.GetResponseStream()
                         Dim bmp As New Bitmap(responseStream)
                         bmp.Save(stem)
+                        bmp.Dispose()
+                        response.Close()
                     End If
                     Dim fs = New FileStream(stem, FileMode.Open, FileAccess.Read)
-                    pic.Image = Image.FromStream(fs)
+                    Using img = Image.FromStream(fs)
+                        pic.Image = New Bitmap(img)
+                    End Using
                     fs.Close()
                     pic.Tag = stem
                     AddHandler pic.DoubleClick, AddressOf picClick
@@ -285,7 +294,9 @@ Public Class frmFeedbackEdit
                 pic.Location = New Point(controlX, controlY)
                 pic.Properties.SizeMode = DevExpress.XtraEditors.Controls.PictureSizeMode.Stretch
                 Dim fs = New FileStream(stem, FileMode.Open, FileAccess.Read)
-                pic.Image = Image.FromStream(fs)
+                Using img = Image.FromStream(fs)
+                    pic.Image = New Bitmap(img)
+                End Using
                 fs.Close()
                 pic.Tag = stem
                 AddHandler pic.DoubleClick, AddressOf picClick
@@ -322,6 +333,7 @@ Public Class frmFeedbackEdit
                 Dim streamImg As MemoryStream = New System.IO.MemoryStream()
                 Dim _Bitmap As System.Drawing.Bitmap = New System.Drawing.Bitmap(b.Image)
                 _Bitmap.Save(streamImg, ImageFormat.Jpeg)
+                _Bitmap.Dispose()
 
                 Dim arrImg As Byte()
                 arrImg = streamImg.ToArray()
@@ -352,6 +364,7 @@ Public Class frmFeedbackEdit
         Dim response As HttpWebResponse = request.GetResponse()
         Dim reader = New StreamReader(response.GetResponseStream())
         Dim responseString As String = reader.ReadToEnd()
+        response.Close()
         dataStream.Close()
 
         Dim data = DirectCast(JsonConvert.DeserializeObject(responseString), Linq.JObject)
@@ -375,7 +388,9 @@ Public Class frmFeedbackEdit
                 pic.Location = New Point(controlX, controlY)
                 pic.Properties.SizeMode = DevExpress.XtraEditors.Controls.PictureSizeMode.Stretch
                 Dim fs = New FileStream(stem, FileMode.Open, FileAccess.Read)
-                pic.Image = Image.FromStream(fs)
+                Using img = Image.FromStream(fs)
+                    pic.Image = New Bitmap(img)
+                End Using
                 fs.Close()
                 pic.Tag = stem
                 AddHandler pic.DoubleClick, AddressOf picClick
@@ -404,6 +419,7 @@ Public Class frmFeedbackEdit
                 Dim streamImg As MemoryStream = New System.IO.MemoryStream()
                 Dim _Bitmap As System.Drawing.Bitmap = New System.Drawing.Bitmap(b.Image)
                 _Bitmap.Save(streamImg, ImageFormat.Jpeg)
+                _Bitmap.Dispose()
 
                 Dim arrImg As Byte()
                 arrImg = streamImg.ToArray()
@@ -441,6 +457,7 @@ Public Class frmFeedbackEdit
         Dim response As HttpWebResponse = request.GetResponse()
         Dim reader = New StreamReader(response.GetResponseStream())
         Dim responseString As String = reader.ReadToEnd()
+        response.Close()
         dataStream.Close()
 
         Me.DialogResult = DialogResult.OK
@@ -462,6 +479,7 @@ Public Class frmFeedbackEdit
             Dim response As HttpWebResponse = request.GetResponse()
             Dim reader = New StreamReader(response.GetResponseStream())
             Dim responseString As String = reader.ReadToEnd()
+            response.Close()
             dataStream.Close()
 
             Me.DialogResult = DialogResult.OK
@@ -484,6 +502,7 @@ Public Class frmFeedbackEdit
             Dim response As HttpWebResponse = request.GetResponse()
             Dim reader = New StreamReader(response.GetResponseStream())
             Dim responseString As String = reader.ReadToEnd()
+            response.Close()
             dataStream.Close()
 
             Me.DialogResult = DialogResult.OK
@@ -506,6 +525,7 @@ Public Class frmFeedbackEdit
             Dim response As HttpWebResponse = request.GetResponse()
             Dim reader = New StreamReader(response.GetResponseStream())
             Dim responseString As String = reader.ReadToEnd()
+            response.Close()
             dataStream.Close()
 
             edtStatus.Text = "处理中"
@@ -531,6 +551,7 @@ Public Class frmFeedbackEdit
             Dim response As HttpWebResponse = request.GetResponse()
             Dim reader = New StreamReader(response.GetResponseStream())
             Dim responseString As String = reader.ReadToEnd()
+            response.Close()
             dataStream.Close()
 
             Me.DialogResult = DialogResult.OK

@@ -31,6 +31,7 @@ Public Class ucFeedBack
         Dim Stream As Stream = response.GetResponseStream()
         Dim sr As New StreamReader(Stream)
         Dim hh As String = sr.ReadToEnd()
+        response.Close()
         Dim jj As JObject = JsonConvert.DeserializeObject(hh)
         Dim aryJobs1 As JArray = jj.GetValue("group")
 
@@ -68,6 +69,7 @@ Public Class ucFeedBack
         If groupId = "" Then
 
             ShowAlertMsg("没有和小程序平台对接")
+            Exit Sub
         End If
 
         Dim sSqlWhere As String = ""
@@ -81,7 +83,7 @@ Public Class ucFeedBack
             sSqlWhere += " AND CREATE_DATE>='" + SqlText(edtCreateDateF.Text) + "' "
         End If
         If edtCreateDateT.Text <> "" Then
-            sSqlWhere += " AND CREATE_DATE<='" + SqlText(edtCreateDateT.Text) + "' "
+            sSqlWhere += " AND CREATE_DATE<='" + SqlText(edtCreateDateT.Text) + " 23:59:59' "
         End If
         If edtGroup.EditValue.ToString <> "0" Then
             sSqlWhere += " AND GROUP_ID=" + edtGroup.EditValue.ToString + " "
@@ -97,6 +99,7 @@ Public Class ucFeedBack
         Dim Stream As Stream = response.GetResponseStream()
         Dim sr As New StreamReader(Stream)
         Dim hh As String = sr.ReadToEnd()
+        response.Close()
         Dim jj As JObject = JsonConvert.DeserializeObject(hh)
         Dim aryJobs1 As JArray = jj.GetValue("list")
 

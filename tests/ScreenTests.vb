@@ -17,12 +17,12 @@ Public MustInherit Class UiTest
     End Sub
 End Class
 
-''' <summary>Opens the screen in a host whose settings have no fleet id; returns the alerts' texts.</summary>
+''' <summary>Opens the screen in a host whose settings have no fleet id; returns the alerts' texts and whether a list was loaded.</summary>
 Public Class AlertProbe
     Inherits MarshalByRefObject
 
-    Function AlertsOnOpen() As String()
-        OpenScreen("张三")
+    Function AlertsOnOpen(ByRef listLoaded As Boolean) As String()
+        listLoaded = OpenScreen("张三").grdList.DataSource IsNot Nothing
         Dim alerts = Application.OpenForms.Cast(Of Form).SelectMany(Function(f) f.Controls.OfType(Of Label)).Select(Function(l) l.Text).ToArray()
         For Each form In Application.OpenForms.Cast(Of Form).ToArray()
             form.Close()
@@ -49,9 +49,11 @@ Public Class ScreenTests
     Sub NoFleetIdShowsAlert()
         Dim config = Path.GetTempFileName()
         File.WriteAllText(config, File.ReadAllText(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile).Replace("""FEED_BACK_GROUP_ID"" value=""1""", """FEED_BACK_GROUP_ID"" value="""""))
+        Dim listLoaded As Boolean
         Dim host = AppDomain.CreateDomain("no fleet id", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = config})
-        Dim alerts = DirectCast(host.CreateInstanceAndUnwrap(GetType(AlertProbe).Assembly.FullName, GetType(AlertProbe).FullName), AlertProbe).AlertsOnOpen()
+        Dim alerts = DirectCast(host.CreateInstanceAndUnwrap(GetType(AlertProbe).Assembly.FullName, GetType(AlertProbe).FullName), AlertProbe).AlertsOnOpen(listLoaded)
         Assert.Contains("没有和小程序平台对接", alerts)
+        Assert.False(listLoaded)
     End Sub
 
     <Fact>
@@ -63,7 +65,7 @@ Public Class ScreenTests
         screen.edtCreateBy.Text = "李四"
         screen.edtStatus.Text = "处理中"
         screen.edtCreateDateF.EditValue = Date.Today
-        screen.edtCreateDateT.EditValue = Date.Today.AddDays(1)
+        screen.edtCreateDateT.EditValue = Date.Today
         screen.edtBRes.Text = "否"
         screen.CRefreshButton2.PerformClick()
         Assert.Contains(Rows(screen), Function(r) r("ID").ToString() = processing)
