@@ -28,12 +28,12 @@ Public Class ucFeedBack
         Dim request As HttpWebRequest = DirectCast(WebRequest.CreateDefault(url), HttpWebRequest)
         request.Method = "GET"
         Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
-        Dim Stream As Stream = response.GetResponseStream()
-        Dim sr As New StreamReader(Stream)
-        Dim hh As String = sr.ReadToEnd()
+        Dim responseStream As Stream = response.GetResponseStream()
+        Dim sr As New StreamReader(responseStream)
+        Dim responseString As String = sr.ReadToEnd()
         response.Close()
-        Dim jj As JObject = JsonConvert.DeserializeObject(hh)
-        Dim aryJobs1 As JArray = jj.GetValue("group")
+        Dim data As JObject = JsonConvert.DeserializeObject(responseString)
+        Dim groups As JArray = data.GetValue("group")
 
         Dim dt1 As New DataTable()
         dt1.Columns.Add("ID")
@@ -44,10 +44,10 @@ Public Class ucFeedBack
         dr1("GROUP_NAME") = ""
         dt1.Rows.Add(dr1)
 
-        For Each tokens2 As JObject In aryJobs1
+        For Each item As JObject In groups
             dr1 = dt1.NewRow()
-            dr1("ID") = tokens2("ID").ToString
-            dr1("GROUP_NAME") = tokens2("GROUP_NAME").ToString
+            dr1("ID") = item("ID").ToString
+            dr1("GROUP_NAME") = item("GROUP_NAME").ToString
             dt1.Rows.Add(dr1)
         Next
         edtGroup.Properties.DataSource = dt1
@@ -96,12 +96,12 @@ Public Class ucFeedBack
         Dim request As HttpWebRequest = DirectCast(WebRequest.CreateDefault(url), HttpWebRequest)
         request.Method = "GET"
         Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
-        Dim Stream As Stream = response.GetResponseStream()
-        Dim sr As New StreamReader(Stream)
-        Dim hh As String = sr.ReadToEnd()
+        Dim responseStream As Stream = response.GetResponseStream()
+        Dim sr As New StreamReader(responseStream)
+        Dim responseString As String = sr.ReadToEnd()
         response.Close()
-        Dim jj As JObject = JsonConvert.DeserializeObject(hh)
-        Dim aryJobs1 As JArray = jj.GetValue("list")
+        Dim data As JObject = JsonConvert.DeserializeObject(responseString)
+        Dim feedbacks As JArray = data.GetValue("list")
 
         dt = New DataTable()
         dt.Columns.Add("ID")
@@ -115,18 +115,18 @@ Public Class ucFeedBack
         dt.Columns.Add("GROUP_NAME")
         dt.Columns.Add("B_RES")
 
-        For Each tokens2 As JObject In aryJobs1
+        For Each item As JObject In feedbacks
             Dim dr As DataRow = dt.NewRow()
-            dr("ID") = tokens2("ID").ToString
-            dr("TYPE") = tokens2("TYPE").ToString
-            dr("MODEL_NAME") = tokens2("MODEL_NAME").ToString
-            dr("QUES_DESC") = tokens2("QUES_DESC").ToString
-            dr("CREATE_BY") = tokens2("CREATE_BY").ToString
-            dr("CREATE_DATE") = tokens2("CREATE_DATE").ToString
-            dr("STATUS") = tokens2("STATUS").ToString
-            dr("PHONE") = tokens2("PHONE").ToString
-            dr("GROUP_NAME") = tokens2("GROUP_NAME").ToString
-            dr("B_RES") = tokens2("B_RES").ToString
+            dr("ID") = item("ID").ToString
+            dr("TYPE") = item("TYPE").ToString
+            dr("MODEL_NAME") = item("MODEL_NAME").ToString
+            dr("QUES_DESC") = item("QUES_DESC").ToString
+            dr("CREATE_BY") = item("CREATE_BY").ToString
+            dr("CREATE_DATE") = item("CREATE_DATE").ToString
+            dr("STATUS") = item("STATUS").ToString
+            dr("PHONE") = item("PHONE").ToString
+            dr("GROUP_NAME") = item("GROUP_NAME").ToString
+            dr("B_RES") = item("B_RES").ToString
             dt.Rows.Add(dr)
         Next
 
