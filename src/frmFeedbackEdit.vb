@@ -18,8 +18,8 @@ Public Class frmFeedbackEdit
 
     Private Sub frmFeedbackEdit_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim sql As String = "SELECT * FROM S_PRIVILEGE WHERE CLASS_NAME IS NOT NULL ORDER BY PRIVILEGE_NAME"
-        Dim dsAdmin As DataSet = TMS.GUI.LogixConnector.UIProxy.ExecuteQuery("CommonBiz", "GetDataBySql", sql)
-        For Each dr As DataRow In dsAdmin.Tables(0).Rows
+        Dim dsPrivilege As DataSet = TMS.GUI.LogixConnector.UIProxy.ExecuteQuery("CommonBiz", "GetDataBySql", sql)
+        For Each dr As DataRow In dsPrivilege.Tables(0).Rows
             edtModel.Properties.Items.Add(dr("PRIVILEGE_NAME").ToString)
         Next
         iniDs()
@@ -148,24 +148,24 @@ Public Class frmFeedbackEdit
             pic.Size = New Size(picW, picH)
             pic.Location = New Point(controlX, controlY)
             pic.Properties.SizeMode = DevExpress.XtraEditors.Controls.PictureSizeMode.Stretch
-            Dim stem As String = GetTempPicPath("feedback_" & id & "_" & i + 1 & ".jpg")
-            If Not File.Exists(stem) Then
+            Dim picPath As String = GetTempPicPath("feedback_" & id & "_" & i + 1 & ".jpg")
+            If Not File.Exists(picPath) Then
                 url = New Uri(feedbackPicUrl & id & "_" & i + 1 & ".jpg")
                 request = DirectCast(WebRequest.CreateDefault(url), HttpWebRequest)
                 request.Method = "GET"
                 response = DirectCast(request.GetResponse(), HttpWebResponse)
                 responseStream = response.GetResponseStream()
                 Dim bmp As New Bitmap(responseStream)
-                bmp.Save(stem)
+                bmp.Save(picPath)
                 bmp.Dispose()
                 response.Close()
             End If
-            Dim fs = New FileStream(stem, FileMode.Open, FileAccess.Read)
+            Dim fs = New FileStream(picPath, FileMode.Open, FileAccess.Read)
             Using img = Image.FromStream(fs)
                 pic.Image = New Bitmap(img)
             End Using
             fs.Close()
-            pic.Tag = stem
+            pic.Tag = picPath
             AddHandler pic.DoubleClick, AddressOf picClick
             pnl1.Controls.Add(pic)
 
@@ -183,64 +183,64 @@ Public Class frmFeedbackEdit
         controlX = 6
         controlY = 6
         For Each item As Linq.JObject In dia
-            Dim dr1 As DataRow = ds.Tables("D_FEEDBACK_DIA").NewRow
-            dr1.Item("ID") = item.Item("ID").ToString
-            dr1.Item("FEEDBACK_ID") = item.Item("FEEDBACK_ID").ToString
-            dr1.Item("CREATE_BY") = item.Item("CREATE_BY").ToString
-            dr1.Item("CREATE_DATE") = item.Item("CREATE_DATE").ToString
-            dr1.Item("CONTENT") = item.Item("CONTENT").ToString
-            dr1.Item("PIC_NO") = item.Item("PIC_NO").ToString
-            ds.Tables("D_FEEDBACK_DIA").Rows.Add(dr1)
+            Dim drDia As DataRow = ds.Tables("D_FEEDBACK_DIA").NewRow
+            drDia.Item("ID") = item.Item("ID").ToString
+            drDia.Item("FEEDBACK_ID") = item.Item("FEEDBACK_ID").ToString
+            drDia.Item("CREATE_BY") = item.Item("CREATE_BY").ToString
+            drDia.Item("CREATE_DATE") = item.Item("CREATE_DATE").ToString
+            drDia.Item("CONTENT") = item.Item("CONTENT").ToString
+            drDia.Item("PIC_NO") = item.Item("PIC_NO").ToString
+            ds.Tables("D_FEEDBACK_DIA").Rows.Add(drDia)
 
-            Dim l1 As New System.Windows.Forms.Label
-            l1.Size = New Size(500, 20)
-            l1.Location = New Point(controlX, controlY)
-            l1.Text = dr1.Item("CREATE_BY").ToString & " " & dr1.Item("CREATE_DATE").ToString & "："
-            If dr1.Item("CREATE_BY").ToString = TMS.Model.UserInfo.userName Then
-                l1.ForeColor = Color.Green
+            Dim lblHeader As New System.Windows.Forms.Label
+            lblHeader.Size = New Size(500, 20)
+            lblHeader.Location = New Point(controlX, controlY)
+            lblHeader.Text = drDia.Item("CREATE_BY").ToString & " " & drDia.Item("CREATE_DATE").ToString & "："
+            If drDia.Item("CREATE_BY").ToString = TMS.Model.UserInfo.userName Then
+                lblHeader.ForeColor = Color.Green
             Else
-                l1.ForeColor = Color.Blue
+                lblHeader.ForeColor = Color.Blue
             End If
-            pnl2.Controls.Add(l1)
+            pnl2.Controls.Add(lblHeader)
             controlY = controlY + 20
 
-            Dim l2 As New LabelControl
-            l2.Size = New Size(500, 20)
-            l2.AutoSizeMode = DevExpress.XtraEditors.LabelAutoSizeMode.Vertical
-            l2.Location = New Point(controlX, controlY)
-            l2.Text = dr1.Item("CONTENT").ToString
-            If dr1.Item("CREATE_BY").ToString = TMS.Model.UserInfo.userName Then
-                l2.ForeColor = Color.Green
+            Dim lblContent As New LabelControl
+            lblContent.Size = New Size(500, 20)
+            lblContent.AutoSizeMode = DevExpress.XtraEditors.LabelAutoSizeMode.Vertical
+            lblContent.Location = New Point(controlX, controlY)
+            lblContent.Text = drDia.Item("CONTENT").ToString
+            If drDia.Item("CREATE_BY").ToString = TMS.Model.UserInfo.userName Then
+                lblContent.ForeColor = Color.Green
             Else
-                l2.ForeColor = Color.Blue
+                lblContent.ForeColor = Color.Blue
             End If
-            pnl2.Controls.Add(l2)
-            controlY = controlY + l2.Size.Height + 8
+            pnl2.Controls.Add(lblContent)
+            controlY = controlY + lblContent.Size.Height + 8
 
-            If dr1.Item("PIC_NO").ToString <> "0" Then
-                For i As Integer = 0 To CInt(dr1.Item("PIC_NO")) - 1
+            If drDia.Item("PIC_NO").ToString <> "0" Then
+                For i As Integer = 0 To CInt(drDia.Item("PIC_NO")) - 1
                     Dim pic As New PictureEdit
                     pic.Size = New Size(picW, picH)
                     pic.Location = New Point(controlX, controlY)
                     pic.Properties.SizeMode = DevExpress.XtraEditors.Controls.PictureSizeMode.Stretch
-                    Dim stem As String = GetTempPicPath("feedbackDia_" & dr1.Item("ID").ToString & "_" & i + 1 & ".jpg")
-                    If Not File.Exists(stem) Then
-                        url = New Uri(feedbackDiaPicUrl & dr1.Item("ID").ToString & "_" & i + 1 & ".jpg")
+                    Dim picPath As String = GetTempPicPath("feedbackDia_" & drDia.Item("ID").ToString & "_" & i + 1 & ".jpg")
+                    If Not File.Exists(picPath) Then
+                        url = New Uri(feedbackDiaPicUrl & drDia.Item("ID").ToString & "_" & i + 1 & ".jpg")
                         request = DirectCast(WebRequest.CreateDefault(url), HttpWebRequest)
                         request.Method = "GET"
                         response = DirectCast(request.GetResponse(), HttpWebResponse)
                         responseStream = response.GetResponseStream()
                         Dim bmp As New Bitmap(responseStream)
-                        bmp.Save(stem)
+                        bmp.Save(picPath)
                         bmp.Dispose()
                         response.Close()
                     End If
-                    Dim fs = New FileStream(stem, FileMode.Open, FileAccess.Read)
+                    Dim fs = New FileStream(picPath, FileMode.Open, FileAccess.Read)
                     Using img = Image.FromStream(fs)
                         pic.Image = New Bitmap(img)
                     End Using
                     fs.Close()
-                    pic.Tag = stem
+                    pic.Tag = picPath
                     AddHandler pic.DoubleClick, AddressOf picClick
                     pnl2.Controls.Add(pic)
 
@@ -256,10 +256,10 @@ Public Class frmFeedbackEdit
                 End If
                 controlX = 6
             End If
-            Dim l3 As New System.Windows.Forms.Label
-            l3.Size = New Size(500, 20)
-            l3.Location = New Point(controlX, controlY)
-            pnl2.Controls.Add(l3)
+            Dim lblSpacer As New System.Windows.Forms.Label
+            lblSpacer.Size = New Size(500, 20)
+            lblSpacer.Location = New Point(controlX, controlY)
+            pnl2.Controls.Add(lblSpacer)
             controlY = controlY + 20
         Next
     End Sub
@@ -274,11 +274,11 @@ Public Class frmFeedbackEdit
     End Function
 
     Private Sub picClick(sender As Object, e As EventArgs)
-        Dim b As PictureEdit = CType(sender, PictureEdit)
-        Process.Start(b.Tag)
+        Dim pic As PictureEdit = CType(sender, PictureEdit)
+        Process.Start(pic.Tag)
     End Sub
 
-    Private Sub CButton1_Click(sender As Object, e As EventArgs) Handles btnPic1.Click
+    Private Sub btnPic1_Click(sender As Object, e As EventArgs) Handles btnPic1.Click
         Dim dialog As New OpenFileDialog()
         dialog.Multiselect = True
         dialog.Filter = "图片|*.jpg;*.jpeg;*.png;*.bmp;"
@@ -288,17 +288,17 @@ Public Class frmFeedbackEdit
         Dim controlY As Integer = 3
         If dialog.ShowDialog() = DialogResult.OK Then
             pnl1.Controls.Clear()
-            For Each stem As String In dialog.FileNames
+            For Each picPath As String In dialog.FileNames
                 Dim pic As New PictureEdit
                 pic.Size = New Size(picW, picH)
                 pic.Location = New Point(controlX, controlY)
                 pic.Properties.SizeMode = DevExpress.XtraEditors.Controls.PictureSizeMode.Stretch
-                Dim fs = New FileStream(stem, FileMode.Open, FileAccess.Read)
+                Dim fs = New FileStream(picPath, FileMode.Open, FileAccess.Read)
                 Using img = Image.FromStream(fs)
                     pic.Image = New Bitmap(img)
                 End Using
                 fs.Close()
-                pic.Tag = stem
+                pic.Tag = picPath
                 AddHandler pic.DoubleClick, AddressOf picClick
                 pnl1.Controls.Add(pic)
 
@@ -328,12 +328,12 @@ Public Class frmFeedbackEdit
 
         If pnl1.Controls.Count <> 0 Then
             For index As Integer = 0 To pnl1.Controls.Count - 1
-                Dim b As PictureEdit = DirectCast(pnl1.Controls(index), PictureEdit)
+                Dim pic As PictureEdit = DirectCast(pnl1.Controls(index), PictureEdit)
 
                 Dim streamImg As MemoryStream = New System.IO.MemoryStream()
-                Dim _Bitmap As System.Drawing.Bitmap = New System.Drawing.Bitmap(b.Image)
-                _Bitmap.Save(streamImg, ImageFormat.Jpeg)
-                _Bitmap.Dispose()
+                Dim bmp As System.Drawing.Bitmap = New System.Drawing.Bitmap(pic.Image)
+                bmp.Save(streamImg, ImageFormat.Jpeg)
+                bmp.Dispose()
 
                 Dim arrImg As Byte()
                 arrImg = streamImg.ToArray()
@@ -382,17 +382,17 @@ Public Class frmFeedbackEdit
         Dim controlY As Integer = 3
         If dialog.ShowDialog() = DialogResult.OK Then
             pnl3.Controls.Clear()
-            For Each stem As String In dialog.FileNames
+            For Each picPath As String In dialog.FileNames
                 Dim pic As New PictureEdit
                 pic.Size = New Size(picW, picH)
                 pic.Location = New Point(controlX, controlY)
                 pic.Properties.SizeMode = DevExpress.XtraEditors.Controls.PictureSizeMode.Stretch
-                Dim fs = New FileStream(stem, FileMode.Open, FileAccess.Read)
+                Dim fs = New FileStream(picPath, FileMode.Open, FileAccess.Read)
                 Using img = Image.FromStream(fs)
                     pic.Image = New Bitmap(img)
                 End Using
                 fs.Close()
-                pic.Tag = stem
+                pic.Tag = picPath
                 AddHandler pic.DoubleClick, AddressOf picClick
                 pnl3.Controls.Add(pic)
 
@@ -406,7 +406,7 @@ Public Class frmFeedbackEdit
         End If
     End Sub
 
-    Private Sub CButton2_Click(sender As Object, e As EventArgs) Handles btnRes.Click
+    Private Sub btnRes_Click(sender As Object, e As EventArgs) Handles btnRes.Click
         If edtContent.Text = "" Then
             MessageBox.Show("留言必填")
             Exit Sub
@@ -414,12 +414,12 @@ Public Class frmFeedbackEdit
 
         If pnl3.Controls.Count <> 0 Then
             For index As Integer = 0 To pnl3.Controls.Count - 1
-                Dim b As PictureEdit = DirectCast(pnl3.Controls(index), PictureEdit)
+                Dim pic As PictureEdit = DirectCast(pnl3.Controls(index), PictureEdit)
 
                 Dim streamImg As MemoryStream = New System.IO.MemoryStream()
-                Dim _Bitmap As System.Drawing.Bitmap = New System.Drawing.Bitmap(b.Image)
-                _Bitmap.Save(streamImg, ImageFormat.Jpeg)
-                _Bitmap.Dispose()
+                Dim bmp As System.Drawing.Bitmap = New System.Drawing.Bitmap(pic.Image)
+                bmp.Save(streamImg, ImageFormat.Jpeg)
+                bmp.Dispose()
 
                 Dim arrImg As Byte()
                 arrImg = streamImg.ToArray()
@@ -433,12 +433,12 @@ Public Class frmFeedbackEdit
         End If
 
         ds.Tables("D_FEEDBACK_DIA").Clear()
-        Dim dr1 As DataRow = ds.Tables("D_FEEDBACK_DIA").NewRow
-        dr1.Item("FEEDBACK_ID") = id
-        dr1.Item("CREATE_BY") = TMS.Model.UserInfo.userName
-        dr1.Item("CONTENT") = edtContent.Text
-        dr1.Item("PIC_NO") = pnl3.Controls.Count
-        ds.Tables("D_FEEDBACK_DIA").Rows.Add(dr1)
+        Dim drDia As DataRow = ds.Tables("D_FEEDBACK_DIA").NewRow
+        drDia.Item("FEEDBACK_ID") = id
+        drDia.Item("CREATE_BY") = TMS.Model.UserInfo.userName
+        drDia.Item("CONTENT") = edtContent.Text
+        drDia.Item("PIC_NO") = pnl3.Controls.Count
+        ds.Tables("D_FEEDBACK_DIA").Rows.Add(drDia)
 
         Dim settings As JsonSerializerSettings = New JsonSerializerSettings()
         settings.StringEscapeHandling = StringEscapeHandling.EscapeNonAscii
