@@ -335,13 +335,9 @@ Public Class frmFeedbackEdit
                 bmp.Save(streamImg, ImageFormat.Jpeg)
                 bmp.Dispose()
 
-                Dim arrImg As Byte()
-                arrImg = streamImg.ToArray()
-                Dim img As String
-                img = Convert.ToBase64String(arrImg)
                 Dim dr As DataRow = ds.Tables("PIC").NewRow
                 dr.Item("SEQ_NO") = index + 1
-                dr.Item("BASE64_STR") = img
+                dr.Item("BASE64_STR") = Convert.ToBase64String(streamImg.ToArray())
                 ds.Tables("PIC").Rows.Add(dr)
             Next
         End If
@@ -353,8 +349,7 @@ Public Class frmFeedbackEdit
 
         Dim uri As String = apiUrl & "?fun=addFeedback"
         Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
-        Dim postData As String = jsonStr
-        Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)
+        Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(jsonStr)
         request.Method = "POST"
         request.ContentType = "application/x-www-form-urlencoded"
         request.ContentLength = byteArray.Length
@@ -421,13 +416,9 @@ Public Class frmFeedbackEdit
                 bmp.Save(streamImg, ImageFormat.Jpeg)
                 bmp.Dispose()
 
-                Dim arrImg As Byte()
-                arrImg = streamImg.ToArray()
-                Dim img As String
-                img = Convert.ToBase64String(arrImg)
                 Dim dr As DataRow = ds.Tables("PIC2").NewRow
                 dr.Item("SEQ_NO") = index + 1
-                dr.Item("BASE64_STR") = img
+                dr.Item("BASE64_STR") = Convert.ToBase64String(streamImg.ToArray())
                 ds.Tables("PIC2").Rows.Add(dr)
             Next
         End If
@@ -446,8 +437,7 @@ Public Class frmFeedbackEdit
 
         Dim uri As String = apiUrl & "?fun=addDia"
         Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
-        Dim postData As String = jsonStr
-        Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)
+        Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(jsonStr)
         request.Method = "POST"
         request.ContentType = "application/x-www-form-urlencoded"
         request.ContentLength = byteArray.Length
@@ -468,8 +458,7 @@ Public Class frmFeedbackEdit
 
             Dim uri As String = apiUrl & "?fun=cancelFeedback&id=" & id
             Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
-            Dim postData As String = ""
-            Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)
+            Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes("")
             request.Method = "POST"
             request.ContentType = "application/x-www-form-urlencoded"
             request.ContentLength = byteArray.Length
@@ -491,8 +480,7 @@ Public Class frmFeedbackEdit
 
             Dim uri As String = apiUrl & "?fun=closeFeedback&id=" & id
             Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
-            Dim postData As String = ""
-            Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)
+            Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes("")
             request.Method = "POST"
             request.ContentType = "application/x-www-form-urlencoded"
             request.ContentLength = byteArray.Length
@@ -514,8 +502,7 @@ Public Class frmFeedbackEdit
 
             Dim uri As String = apiUrl & "?fun=doFeedback&id=" & id
             Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
-            Dim postData As String = ""
-            Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)
+            Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes("")
             request.Method = "POST"
             request.ContentType = "application/x-www-form-urlencoded"
             request.ContentLength = byteArray.Length
@@ -540,8 +527,7 @@ Public Class frmFeedbackEdit
 
             Dim uri As String = apiUrl & "?fun=finishFeedback&id=" & id & "&finishBy=" & TMS.Model.UserInfo.userName
             Dim request As HttpWebRequest = HttpWebRequest.Create(uri)
-            Dim postData As String = ""
-            Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)
+            Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes("")
             request.Method = "POST"
             request.ContentType = "application/x-www-form-urlencoded"
             request.ContentLength = byteArray.Length
